@@ -1,0 +1,3 @@
+Public Class ImageInfo
+    Public Property ImageName As String
+End Class
