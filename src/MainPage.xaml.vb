@@ -26,9 +26,9 @@ Public NotInheritable Class MainPage
     End Sub
 
     Private Sub ListBox1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles ListBox1.SelectionChanged
-        myUri = (DirectCast(ListBox1.SelectedItem, ImageInfo)).ImageName
+        myUri = (DirectCast(ListBox1.SelectedItem, ImageInfo))?.ImageName
         ' Adding waits for a selection because myUri is set only here.
-        addButton.IsEnabled = True
+        addButton.IsEnabled = myUri IsNot Nothing
     End Sub
 
     Private Async Sub addButton_Click(sender As Object, e As RoutedEventArgs) Handles addButton.Click

@@ -89,7 +89,7 @@ Namespace Windows.UI.Xaml.Controls
         Public Event SelectionChanged(sender As Object, e As SelectionChangedEventArgs)
         Friend Overrides Sub Touch(touch As String())
             SelectedIndex = touch(1)
-            SelectedItem = ItemsSource(SelectedIndex)
+            SelectedItem = If(SelectedIndex < 0, Nothing, ItemsSource(SelectedIndex))
             RaiseEvent SelectionChanged(Me, Nothing)
         End Sub
     End Class

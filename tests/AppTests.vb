@@ -11,7 +11,7 @@ Public Class AppTests
 
     <Fact>
     Public Sub AddPinsTheSelectedPictureOnce()
-        Dim lines = Run("addButton", "ListBox1 2", "addButton", "addButton", "deleteButton")
+        Dim lines = Run("addButton", "ListBox1 2", "addButton", "addButton", "ListBox1 -1", "addButton", "deleteButton")
         Assert.True(Assert.Single(lines) Like "Start: SecondaryTile.03 | タイルの名前 | SecondaryTile Sample | タイルを追加した時刻=* | ShowNameOnWideLogo | ms-appx:///Images/Sea.png | ms-appx:///Images/Sea.png | Dark")
     End Sub
 
