@@ -26,7 +26,7 @@ Public NotInheritable Class MainPage
     End Sub
 
     Private Sub ListBox1_SelectionChanged(sender As Object, e As SelectionChangedEventArgs) Handles ListBox1.SelectionChanged
-        myUri = (DirectCast(ListBox1.SelectedItem, ImageInfo))?.ImageName
+        myUri = DirectCast(ListBox1.SelectedItem, ImageInfo)?.ImageName
         ' Adding waits for a selection because myUri is set only here.
         addButton.IsEnabled = myUri IsNot Nothing
     End Sub
